@@ -32,6 +32,7 @@ Partial Class Form1
         Me.止めるToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.印刷ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ホームToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.フォントの設定ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -55,7 +56,7 @@ Partial Class Form1
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.戻るToolStripMenuItem, Me.進むToolStripMenuItem, Me.更新ToolStripMenuItem, Me.止めるToolStripMenuItem, Me.印刷ToolStripMenuItem, Me.ホームToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.戻るToolStripMenuItem, Me.進むToolStripMenuItem, Me.更新ToolStripMenuItem, Me.止めるToolStripMenuItem, Me.印刷ToolStripMenuItem, Me.ホームToolStripMenuItem, Me.フォントの設定ToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 20)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(952, 24)
@@ -98,6 +99,12 @@ Partial Class Form1
         Me.ホームToolStripMenuItem.Size = New System.Drawing.Size(52, 20)
         Me.ホームToolStripMenuItem.Text = "ホーム"
         '
+        'フォントの設定ToolStripMenuItem
+        '
+        Me.フォントの設定ToolStripMenuItem.Name = "フォントの設定ToolStripMenuItem"
+        Me.フォントの設定ToolStripMenuItem.Size = New System.Drawing.Size(89, 20)
+        Me.フォントの設定ToolStripMenuItem.Text = "フォントの設定"
+        '
         'Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -125,5 +132,6 @@ Partial Class Form1
     Friend WithEvents 止めるToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 印刷ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ホームToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents フォントの設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

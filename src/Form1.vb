@@ -152,7 +152,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub フォントの設定ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub フォントの設定ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles フォントの設定ToolStripMenuItem.Click
 
         'FontDialogのインスタンスを作成
         Dim fd As New FontDialog()

@@ -22,7 +22,7 @@ Public Class Form1Tests
         Using form = Start()
             Assert.Equal("～Web Adventureβ～", form.Text)
             Assert.Equal("http://www.yahoo.co.jp/", form.ComboBox1.Text)
-            Assert.Equal({"戻る", "進む", "更新", "中止", "印刷", "ホーム"},
+            Assert.Equal({"戻る", "進む", "更新", "中止", "印刷", "ホーム", "フォントの設定"},
                          form.MenuStrip1.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text).ToArray())
             Assert.Null(form.WebBrowser1.Url)
         End Using
