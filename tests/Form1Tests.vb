@@ -3,7 +3,9 @@
 ' Each test drives Form1 as the program builds it, under an X display.
 Public Class Form1Tests
 
+    ' Starts Form1 on this thread with the synchronization context that Application.Run would give it.
     Friend Shared Function Start() As Form1
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim form As New Form1()
         form.Show()
         Application.DoEvents()
