@@ -58,7 +58,8 @@ Public Class Form1
       ByVal sender As Object, _
       ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs _
       ) Handles WebBrowser1.Navigated
-        Me.Text = WebBrowser1.Document.Title.ToString + " - ～Web Adventureβ～ "
+        ' A file that is not an HTML page, such as one a plugin shows, has no Document and no title.
+        Me.Text = WebBrowser1.Document?.Title.ToString + " - ～Web Adventureβ～ "
         '現在表示中のURLを表示
         ComboBox1.Text = WebBrowser1.Url.ToString
     End Sub

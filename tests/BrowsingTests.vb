@@ -45,6 +45,8 @@ Public Class BrowsingTests
         Using form = Form1Tests.Start()
             Visit(form, server.Page("a", "A"), "A")
             Visit(form, server.Page("b", "B"), "B")
+            ' A file that is not an HTML page has no document, and so no title.
+            Visit(form, server.Page("c.pdf", "C"), "")
         End Using
     End Sub
 

@@ -1,4 +1,5 @@
-' Serves the tests' pages on 127.0.0.1. A page whose address ends in "slow" answers after a second.
+' Serves the tests' pages on 127.0.0.1. A page whose address ends in "slow" answers after a second; one
+' that ends in ".pdf" is served as a PDF file, not as HTML.
 Friend Class PageServer
     Implements IDisposable
 
@@ -34,6 +35,7 @@ Friend Class PageServer
         If path.EndsWith("slow") Then Threading.Thread.Sleep(1000)
         Dim html As String = Nothing
         context.Response.StatusCode = If(pages.TryGetValue(path, html), 200, 404)
+        context.Response.ContentType = If(path.EndsWith(".pdf"), "application/pdf", "text/html")
         Dim bytes = Text.Encoding.UTF8.GetBytes(If(html, ""))
         context.Response.OutputStream.Write(bytes, 0, bytes.Length)
         context.Response.Close()

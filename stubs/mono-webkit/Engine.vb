@@ -32,12 +32,15 @@ Namespace Mono.WebKit
                         index = history.Count - 1
                     End If
                     current = index
+                    Dim html = If(fetching.ResponseHeaders(HttpResponseHeader.ContentType), "").StartsWith("text/html")
                     Dim found = Regex.Match(e.Result, "<title[^>]*>(.*?)</title>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-                    title = If(found.Success, WebUtility.HtmlDecode(found.Groups(1).Value.Trim()), "")
+                    title = If(html AndAlso found.Success, WebUtility.HtmlDecode(found.Groups(1).Value.Trim()), "")
                     ' Mono's WebBrowser makes its Document at LoadFinished and raises Navigated at LoadCommited.
+                    ' A resource that is not an HTML page, such as a plugin's file, has no document at Navigated.
                     RaiseEvent LoadStarted(Me, New LoadStartedEventArgs(url, ""))
-                    RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs(url))
+                    If html Then RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs(url))
                     RaiseEvent LoadCommited(Me, New LoadCommitedEventArgs(url))
+                    If Not html Then RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs(url))
                 End Sub
             fetching.DownloadStringAsync(New Uri(url))
         End Sub
